@@ -13,7 +13,7 @@ Namespace My
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
         End Sub
 
-        Public Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs)
+        Public Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
             My.Forms.frmException.txtError.Text = "Renrirex CW'Ider"
             My.Forms.frmException.txtError.Text &= vbCrLf & "Build Date :" & My.Settings.BuildDate.ToString()
             My.Forms.frmException.txtError.Text &= vbCrLf & "OS Version: " & My.Computer.Info.OSFullName
