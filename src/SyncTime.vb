@@ -17,7 +17,7 @@ Public Class SyncTime
 
         Try
             ' connect to NIST over TCP on port 13
-            timeServer = New System.Net.Sockets.TcpClient("time.nist.gov", 13)
+            timeServer = New System.Net.Sockets.TcpClient(My.Settings.TimeServer, 13)
 
             reader = New System.IO.StreamReader(timeServer.GetStream())
             ' The daytime service sends one line and then closes, so reading to the end
