@@ -52,16 +52,13 @@ Namespace My
             End Set
         End Property
         
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("time.nist.gov")>  _
-        Public Property TimeServer() As String
+        Public ReadOnly Property TimeServer() As String
             Get
                 Return CType(Me("TimeServer"),String)
             End Get
-            Set
-                Me("TimeServer") = value
-            End Set
         End Property
     End Class
 End Namespace
