@@ -92,3 +92,15 @@ Public Class ClockTests
         End Using
     End Sub
 End Class
+
+Public Class SettingsTests
+
+    <Fact>
+    Public Sub BuildDateOutlivesTheEndOfARun()
+        Assert.Equal("Sept 14, 2026", MelroRix.My.Settings.BuildDate)
+        GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(MelroRix.My.Application, Nothing)
+        MelroRix.My.Settings.Reload()
+        Assert.Equal("Sept 14, 2026", MelroRix.My.Settings.BuildDate)
+    End Sub
+
+End Class
