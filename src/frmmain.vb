@@ -24,22 +24,23 @@ Public Class frmmain
 
     Private Sub frmmain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         LicenseGood = VerifyKey()
-        If Not LicenseGood Then
-            ' With AppStartTime still unset, the nag counts this start as 10 seconds.
-            AppEndTime = Now()
-            Dim nag As New frmNag
-            nag.ShowDialog()
-        End If
+        ' With AppStartTime still unset, the nag counts this start as 10 seconds.
+        If Not LicenseGood Then ShowNag()
         Timer1.Start()
     End Sub
 
     Private Sub frmmain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If Not LicenseGood Then
-            ' The nag adds AppEndTime - AppStartTime, the length of this session.
-            AppEndTime = Now()
-            Dim nag As New frmNag
+        If Not LicenseGood Then ShowNag()
+    End Sub
+
+    ''' <summary>
+    ''' The nag adds AppEndTime - AppStartTime to the time used, so AppEndTime is set to now first.
+    ''' </summary>
+    Private Sub ShowNag()
+        AppEndTime = Now()
+        Using nag As New frmNag
             nag.ShowDialog()
-        End If
+        End Using
     End Sub
 
     Private Sub ShowSmallClockToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowSmallClockToolStripMenuItem.Click

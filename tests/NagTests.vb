@@ -14,9 +14,13 @@ Public Class NagTests
         Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Google\Mapper(Cw)", "Coordinates", copies(4))
     End Sub
 
-    Private Function ShowNag(ByVal sessionSeconds As Integer) As String()
+    Private Sub SetSession(ByVal seconds As Integer)
         main.AppStartTime = New DateTime(2026, 12, 1, 20, 0, 0)
-        main.AppEndTime = main.AppStartTime.AddSeconds(sessionSeconds)
+        main.AppEndTime = main.AppStartTime.AddSeconds(seconds)
+    End Sub
+
+    Private Function ShowNag(ByVal sessionSeconds As Integer) As String()
+        SetSession(sessionSeconds)
         Using nag As New frmNag
             nag.Show()
             nag.Close()
@@ -52,8 +56,38 @@ Public Class NagTests
     End Sub
 
     <Fact>
+    Public Sub UnlicensedRunShowsTheNagAtStartAndAddsTheSessionAtClose()
+        StoreTimeUsed(0, 0, 0, 0, 0)
+        Dim timesShown As New List(Of String)
+        ' Closes each dialog as soon as it waits for the user, noting the time used that a nag shows.
+        Dim closeDialogs As EventHandler =
+            Sub()
+                For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    If TypeOf dialog Is frmNag Then timesShown.Add(DirectCast(dialog, frmNag).lblTimeUsed.Text)
+                    dialog.Close()
+                Next
+            End Sub
+        AddHandler Application.Idle, closeDialogs
+        Try
+            Dim window As frmmain = MelroRix.My.Forms.frmmain
+            window.AppStartTime = Nothing
+            window.Show()
+            Assert.Equal({"Cumulative Time Used : 00:00:10"}, timesShown)
+            Assert.False(window.LicenseGood)
+            Assert.True(window.Timer1.Enabled)
+            ' A session of a minute, besides the 10 seconds counted at start.
+            window.AppStartTime = window.AppStartTime.AddSeconds(-60)
+            window.Close()
+            Assert.Equal({"Cumulative Time Used : 00:00:10", "Cumulative Time Used : 00:01:20"}, timesShown)
+        Finally
+            RemoveHandler Application.Idle, closeDialogs
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LicenceManagerFromTheNagRefusesAnEmptyKey()
         StoreTimeUsed(0, 0, 0, 0, 0)
+        SetSession(0)
         Dim manager As frmLicenseManager = MelroRix.My.Forms.frmLicenseManager
         Dim answer As String = Nothing
         AddHandler manager.Shown,
