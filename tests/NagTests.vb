@@ -1,5 +1,3 @@
-Imports Microsoft.Win32
-
 Public Class NagTests
     Private ReadOnly main As frmmain = MelroRix.My.Forms.frmmain
 
