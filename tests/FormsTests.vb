@@ -13,8 +13,8 @@ Public Class FormsTests
         Dim report As frmException = MelroRix.My.Forms.frmException
         AddHandler report.Shown, Sub() report.Close()
         ' As the application framework reports an exception that nothing caught.
-        GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnUnhandledException", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
-            MelroRix.My.Application, {New ApplicationServices.UnhandledExceptionEventArgs(False, New InvalidOperationException("Tom & Jerry's fault"))})
+        CallProtected(GetType(ApplicationServices.WindowsFormsApplicationBase), MelroRix.My.Application, "OnUnhandledException",
+                      New ApplicationServices.UnhandledExceptionEventArgs(False, New InvalidOperationException("Tom & Jerry's fault")))
         Dim text As String = report.txtError.Text
         Assert.StartsWith("Renrirex CWIder" & vbCrLf & "Build Date :Sept 14, 2026", text)
         Assert.Contains("Name: " & Environment.MachineName, text)
@@ -28,10 +28,6 @@ End Class
 Public Class ClockTests
     Private ReadOnly main As frmmain = MelroRix.My.Forms.frmmain
 
-    Private Sub Tick(ByVal timer As Timer)
-        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(timer, {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub MenuOpensSmallClockShowingCountdownAndDoubleClickRestartsIt()
         main.TimeToId = 125
@@ -44,9 +40,9 @@ Public Class ClockTests
             main.TimeToId = -5
             Assert.True(WaitFor(Function() clock.lblClock.Text = "00:00"))
 
-            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(clock.lblClock, {EventArgs.Empty})
+            CallProtected(GetType(Control), clock.lblClock, "OnDoubleClick", EventArgs.Empty)
             Assert.True(main.ManualSend)
-            Tick(main.Timer1)
+            CallProtected(GetType(Timer), main.Timer1, "OnTick", EventArgs.Empty)
             Assert.False(main.ManualSend)
             Assert.True(WaitFor(Function() clock.lblClock.Text = "10:00"))
         Finally
@@ -60,10 +56,10 @@ Public Class ClockTests
     <Fact>
     Public Sub CountdownTicksEverySecondAndRestartsWhenDue()
         main.TimeToId = 125
-        Tick(main.Timer1)
+        CallProtected(GetType(Timer), main.Timer1, "OnTick", EventArgs.Empty)
         Assert.Equal(124, main.TimeToId)
         main.TimeToId = 1
-        Tick(main.Timer1)
+        CallProtected(GetType(Timer), main.Timer1, "OnTick", EventArgs.Empty)
         Assert.Equal(600, main.TimeToId)
     End Sub
 
@@ -98,7 +94,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub BuildDateOutlivesTheEndOfARun()
         Assert.Equal("Sept 14, 2026", MelroRix.My.Settings.BuildDate)
-        GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(MelroRix.My.Application, Nothing)
+        CallProtected(GetType(ApplicationServices.WindowsFormsApplicationBase), MelroRix.My.Application, "OnShutdown")
         MelroRix.My.Settings.Reload()
         Assert.Equal("Sept 14, 2026", MelroRix.My.Settings.BuildDate)
     End Sub

@@ -6,6 +6,13 @@ Friend Module Helpers
     ReadOnly Property AppName As String = DirectCast(GetType(frmmain).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyProductAttribute), False)(0), Reflection.AssemblyProductAttribute).Product
 
     ''' <summary>
+    ''' Calls a protected method, such as the one that raises an event, as the framework does.
+    ''' </summary>
+    Sub CallProtected(ByVal declaringType As Type, ByVal target As Object, ByVal name As String, ByVal ParamArray arguments As Object())
+        declaringType.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, arguments)
+    End Sub
+
+    ''' <summary>
     ''' Runs the message loop until the condition holds or five seconds pass.
     ''' </summary>
     Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
