@@ -30,10 +30,13 @@ Public Class SyncTime
         Catch ex As System.Exception
             ' return invalid time
             Return DateTime.MinValue
+        Finally
+            ' closing the client also closes its stream when reading failed
+            If timeServer IsNot Nothing Then timeServer.Close()
         End Try
 
-        ' check for empty string
-        If dateString = "" Then
+        ' check for a reply too short to hold the UTC(NIST) mark, an empty one included
+        If dateString.Length < 47 Then
             ' return invalid time
             Return DateTime.MinValue
         End If

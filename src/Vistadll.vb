@@ -80,9 +80,9 @@ Module Vistadll
             ' 0.
             SetMicBoost(Convert.ToBoolean(SoundCardLevels(6)), err)
             SetNoMonitor(Convert.ToBoolean(SoundCardLevels(7)), err)
-            SetBass(Convert.ToDouble(SoundCardLevels(8)), err)
-            SetMidRange(Convert.ToDouble(SoundCardLevels(9)), err)
-            SetTreble(Convert.ToDouble(SoundCardLevels(10)), err)
+            SetBass(Convert.ToDouble(SoundCardLevels(8), System.Globalization.CultureInfo.InvariantCulture), err)
+            SetMidRange(Convert.ToDouble(SoundCardLevels(9), System.Globalization.CultureInfo.InvariantCulture), err)
+            SetTreble(Convert.ToDouble(SoundCardLevels(10), System.Globalization.CultureInfo.InvariantCulture), err)
             SetMicRecordVolume(Convert.ToInt32(SoundCardLevels(11)), err)
             SetLineRecordVolume(Convert.ToInt32(SoundCardLevels(12)), err)
         Catch ex As Exception

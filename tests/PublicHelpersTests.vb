@@ -24,6 +24,7 @@ Public Class SyncTimeTests
     <InlineData(vbLf & "60300 24-01-02 12:34:56 00 0 0  50.0 UTC(USNO) * " & vbLf, "0001-01-01 00:00:00")>
     <InlineData(vbLf & "60300 24-01-02 12:34:56 00 0 2  50.0 UTC(NIST) * " & vbLf, "0001-01-01 00:00:00")>
     <InlineData(vbLf & "15000 99-12-31 12:34:56 00 0 0  50.0 UTC(NIST) * " & vbLf, "0001-01-01 00:00:00")>
+    <InlineData("Rate limit exceeded" & vbLf, "0001-01-01 00:00:00")>
     Public Sub GetNISTTimeTakesTheCenturyFromTheJulianDayAndRejectsBadReplies(ByVal reply As String, ByVal expected As String)
         Dim listener As New TcpListener(IPAddress.Loopback, 13)
         listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
