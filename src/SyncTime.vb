@@ -58,10 +58,10 @@ Public Class SyncTime
         Dim myJulianDate As Integer
         myJulianDate = Integer.Parse(dateString.Substring(1, 5))
 
-        Dim myYear, myMonth, myDate, myHour, myMin, mySec As Integer
+        Dim myYear, myMonth, myDay, myHour, myMin, mySec As Integer
         myYear = Integer.Parse(dateString.Substring(7, 2))
         myMonth = Integer.Parse(dateString.Substring(10, 2))
-        myDate = Integer.Parse(dateString.Substring(13, 2))
+        myDay = Integer.Parse(dateString.Substring(13, 2))
         myHour = Integer.Parse(dateString.Substring(16, 2))
         myMin = Integer.Parse(dateString.Substring(19, 2))
         mySec = Integer.Parse(dateString.Substring(22, 2))
@@ -79,6 +79,6 @@ Public Class SyncTime
             myYear += 1900
         End If
 
-        Return New DateTime(myYear, myMonth, myDate, myHour, myMin, mySec)
+        Return New DateTime(myYear, myMonth, myDay, myHour, myMin, mySec)
     End Function
 End Class

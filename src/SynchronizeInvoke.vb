@@ -5,17 +5,17 @@
 Public Module SynchronizeInvoke
 
     Public Delegate Sub ChangeValueDelegate(ByVal ctrl As ProgressBar, ByVal v As Integer)
-    Public Delegate Sub ChangeProgressBarStyleDelegate(ByVal Crtl As Control, ByVal v As Integer)
-    Public Delegate Sub ChangeMenuEnableValueDelegate(ByVal Crtl As MenuStrip, ByVal v As Long)
-    Public Delegate Sub ChangeRadioCheckedDelegate(ByVal Crtl As Control, ByVal v As Boolean)
-    Public Delegate Sub ChangeEnableDelegate(ByVal Crtle As Control, ByVal v As Boolean)
-    Public Delegate Sub ChangeSliderValueDelegate(ByVal Crtl As TrackBar, ByVal v As Long)
-    Public Delegate Sub ChangeComboItemDelegate(ByVal Crtl As ComboBox, ByVal v As String)
-    Public Delegate Sub ChangeComboIndexDelegate(ByVal Crtl As ComboBox, ByVal v As Integer)
+    Public Delegate Sub ChangeProgressBarStyleDelegate(ByVal ctrl As Control, ByVal v As Integer)
+    Public Delegate Sub ChangeMenuEnableValueDelegate(ByVal ctrl As MenuStrip, ByVal v As Long)
+    Public Delegate Sub ChangeRadioCheckedDelegate(ByVal ctrl As Control, ByVal v As Boolean)
+    Public Delegate Sub ChangeEnableDelegate(ByVal ctrl As Control, ByVal v As Boolean)
+    Public Delegate Sub ChangeSliderValueDelegate(ByVal ctrl As TrackBar, ByVal v As Long)
+    Public Delegate Sub ChangeComboItemDelegate(ByVal ctrl As ComboBox, ByVal v As String)
+    Public Delegate Sub ChangeComboIndexDelegate(ByVal ctrl As ComboBox, ByVal v As Integer)
     Public Delegate Sub ChangeTextAppendDelegate(ByVal ctrl As TextBox, ByVal v As String)
     Public Delegate Sub ChangeTextDelegate(ByVal ctrl As Control, ByVal v As String)
-    Public Delegate Sub ChangeForeColorDelegate(ByVal Crtl As Control, ByVal v As Color)
-    Public Delegate Sub ChangeVisibleDelegate(ByVal crtl As ToolStrip, ByVal v As Boolean)
+    Public Delegate Sub ChangeForeColorDelegate(ByVal ctrl As Control, ByVal v As Color)
+    Public Delegate Sub ChangeVisibleDelegate(ByVal ctrl As ToolStrip, ByVal v As Boolean)
     Public Sub ChangeMenuEnable(ByVal ctrl As MenuStrip, ByVal v As Integer)
         If Not ctrl Is Nothing AndAlso ctrl.InvokeRequired Then
             ' Invoke blocks until the UI thread re-enters this same method. There InvokeRequired

@@ -37,7 +37,7 @@ Public Class frmSmallClock
         End Try
     End Sub
 
-    Private Sub lblClock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClock.DoubleClick
+    Private Sub lblClock_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClock.DoubleClick
         frmmain.ManualSend = True
     End Sub
 End Class
