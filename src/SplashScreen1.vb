@@ -14,7 +14,7 @@ Public NotInheritable Class SplashScreen1
             ApplicationTitle.Text = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
         End If
 
-        Version.Text = "Version: " & System.Windows.Forms.Application.ProductVersion.Substring(0, 5) & Chr(13) & "Build Date: " & My.Settings.BuildDate
+        Version.Text = "Version: " & System.Windows.Forms.Application.ProductVersion.Substring(0, 5) & vbCr & "Build Date: " & My.Settings.BuildDate
 
         'Copyright info
         Copyright.Text = My.Application.Info.Copyright

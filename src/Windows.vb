@@ -12,7 +12,7 @@ Module Windows
         tp = _form.Top
         ' A minimized or maximized form reports that state's coordinates, while RestoreBounds
         ' holds its normal position.
-        If _form.WindowState <> 0 Then
+        If _form.WindowState <> FormWindowState.Normal Then
             lf = _form.RestoreBounds.Left
             tp = _form.RestoreBounds.Top
         End If

@@ -28,7 +28,7 @@ Public Class frmSmallClock
         Try
             ' For example, 125 seconds shows as "02:05".
             id_min = frmmain.TimeToId \ 60
-            id_sec = Convert.ToInt64(frmmain.TimeToId) Mod 60
+            id_sec = frmmain.TimeToId Mod 60
             ' Once the ID is overdue, the remainder turns negative and is shown as zero seconds.
             If id_sec < 0 Then id_sec = 0
             lblClock.Text = Format(id_min, "00") & ":" & Format(id_sec, "00")
